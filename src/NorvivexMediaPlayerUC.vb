@@ -157,7 +157,7 @@ Public Class NorvivexMediaPlayerUC
                 If Not IsDBNull(m_tb.Rows(i).Item("IsMark")) Then isMark = (m_tb.Rows(i).Item("IsMark") = "1")
 
 
-                c = New clsPlayListRecord(m_tb.Rows(i).Item(0).ToString(), s, isMark, PlayLock, Nothing, i)
+                c = New clsPlayListRecord(m_tb.Rows(i).Item(0).ToString(), s, isMark, PlayLock, Nothing, i + 1)
                 arPl.Add(c)
                 Dim name = Path.GetFileName(c.m_sPath)
                 Dim item = New ListViewItem(name, 0)

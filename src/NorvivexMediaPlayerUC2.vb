@@ -122,7 +122,7 @@ Public Class NorvivexMediaPlayerUC2
                 bIsLock = False : bIsMark = False
                 If Not IsDBNull(NorvivexMediaPlayerUC.m_tb.Rows(i).Item("PlayLock")) Then bIsLock = (NorvivexMediaPlayerUC.m_tb.Rows(i).Item("PlayLock") = "1")
                 If Not IsDBNull(NorvivexMediaPlayerUC.m_tb.Rows(i).Item("IsMark")) Then bIsMark = NorvivexMediaPlayerUC.m_tb.Rows(i).Item("IsMark") = "1"
-                pli = New clsPlayListRecord(NorvivexMediaPlayerUC.m_tb.Rows(i).Item(0).ToString, sPath, bIsMark, bIsLock, Nothing, i)
+                pli = New clsPlayListRecord(NorvivexMediaPlayerUC.m_tb.Rows(i).Item(0).ToString, sPath, bIsMark, bIsLock, Nothing, i + 1)
 
                 arPl.Add(pli)
                 Dim s As String = System.IO.Path.GetFileName(pli.m_sPath)
