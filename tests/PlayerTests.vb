@@ -3,12 +3,6 @@ Imports Res = MelveRo.My.Resources.Resources
 
 ''' <summary>Jobs 1 to 8: the start and NorvivexMediaPlayerUC with its playlist window.</summary>
 Public Class PlayerTests
-    Private Function Player(ByVal ParamArray ids() As String) As NorvivexMediaPlayerUC
-        Dim uc = Hosted(Of NorvivexMediaPlayerUC)()
-        Assert.Empty(Modal(Sub() uc.Init(Cs(), 1, "", Query(ids))))
-        Return uc
-    End Function
-
     <Fact>
     Public Sub Start_MainInitialisesAndShowsThePlayer()
         Reset()

@@ -111,6 +111,13 @@ Public Module TestKit
         Return c
     End Function
 
+    ''' <summary>NorvivexMediaPlayerUC hosted and opened on the calls of a query.</summary>
+    Public Function Player(ByVal ParamArray ids() As String) As MelveRo.NorvivexMediaPlayerUC
+        Dim uc = Hosted(Of MelveRo.NorvivexMediaPlayerUC)()
+        Assert.Empty(Modal(Sub() uc.Init(Cs(), 1, "", Query(ids))))
+        Return uc
+    End Function
+
     ''' <summary>A playlist's file names in order.</summary>
     Public Function Paths(ByVal pl As IEnumerable(Of MelveRo.clsPlayListRecord)) As String()
         Return pl.Select(Function(r) r.m_sPath).ToArray()
