@@ -29,6 +29,11 @@ Namespace StandIns
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then m_timer.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
+
         Protected MustOverride Sub OnStateChange(ByVal oldState As State, ByVal newState As State)
 
         Private m_sFile As String = ""

@@ -3,6 +3,8 @@ Imports Host
 
 ''' <summary>Jobs 9 and 10: the embeddable controls in the example host.</summary>
 Public Class HostTests
+    Inherits UiTest
+
     Private Shared Function Shown(ByVal f As HostForm) As HostForm
         Assert.Empty(Modal(Sub()
                                f.Show()

@@ -2,6 +2,8 @@ Imports MelveRo
 
 ''' <summary>Jobs 7 and 8: the playlist window and its context menu.</summary>
 Public Class PlayListTests
+    Inherits UiTest
+
     Private Shared Sub SelectOnly(ByVal lv As ListView, ByVal ParamArray idx() As Integer)
         For Each it As ListViewItem In lv.Items
             it.Selected = idx.Contains(it.Index)

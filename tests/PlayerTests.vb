@@ -3,6 +3,8 @@ Imports Res = MelveRo.My.Resources.Resources
 
 ''' <summary>Jobs 1 to 8: the start and NorvivexMediaPlayerUC with its playlist window.</summary>
 Public Class PlayerTests
+    Inherits UiTest
+
     <Fact>
     Public Sub Start_MainInitialisesAndShowsThePlayer()
         Reset()

@@ -123,3 +123,14 @@ Public Module TestKit
         Return pl.Select(Function(r) r.m_sPath).ToArray()
     End Function
 End Module
+
+''' <summary>Each test's windows, and the players in them, are gone after it.</summary>
+Public MustInherit Class UiTest
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+    End Sub
+End Class

@@ -6,7 +6,14 @@ Imports System.Windows.Forms
 Module GoldWave
     Sub Main(ByVal args() As String)
         Dim sFile As String = If(args.Length > 0, args(0), "")
-        Dim sSize As String = If(File.Exists(sFile), New FileInfo(sFile).Length & " bytes", "not found")
+        Dim sSize As String
+        Try
+            Using f As New FileStream(sFile, FileMode.Open, FileAccess.Read)
+                sSize = f.Length & " bytes"
+            End Using
+        Catch ex As Exception
+            sSize = "not found"
+        End Try
         Dim frm As New Form With {.Text = "GoldWave stand-in", .Width = 500, .Height = 120}
         frm.Controls.Add(New Label With {.Text = sFile & Environment.NewLine & sSize, .Dock = DockStyle.Fill})
         Application.Run(frm)
