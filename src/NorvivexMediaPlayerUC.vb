@@ -457,7 +457,7 @@ Public Class NorvivexMediaPlayerUC
                 Else
                     picBack.Enabled = True
                 End If
-                If m_nIndex >= arPl.Count Then
+                If m_nIndex + 1 >= arPl.Count Then
                     picNext.Enabled = False
                 Else
                     picNext.Enabled = True
@@ -563,6 +563,7 @@ Public Class NorvivexMediaPlayerUC
         Try
             If (m_nIndex + 1) < arPl.Count Then
                 picNext_Click(Me, Nothing)
+                Exit Sub
             End If
             Try
                 If arPl.Count > m_nIndex Then

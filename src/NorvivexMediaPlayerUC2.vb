@@ -288,7 +288,6 @@ Public Class NorvivexMediaPlayerUC2
             If clsFileInfo.GetCheckedPath(item.m_sPath, NorvivexMediaPlayerUC.sArchiveServerName) Then
                 If m_playlog Is Nothing Then m_playlog = New clsPlayedLog
                 If m_playlog.AddLog(NorvivexMediaPlayerUC.iUserId, item.m_sGuid) Then
-                    m_nIndex = item.m_nIndex - 1
                     Try
                         Me.AxMediaPlayer1.Ctlcontrols.stop()
                         Me.AxMediaPlayer1.close()
@@ -297,6 +296,7 @@ Public Class NorvivexMediaPlayerUC2
                     Catch ex As Exception
 
                     End Try
+                    m_nIndex = item.m_nIndex - 1
                     RaiseEvent OnStartPlaying(item.m_sGuid, item.m_sPath)
                     Me.AxMediaPlayer1.URL() = item.m_sPath
                     Me.AxMediaPlayer1.Ctlcontrols.play()

@@ -120,7 +120,7 @@ Partial Class frmPlayList
         '
         Me.FindTargetToolStripMenuItem.Image = CType(resources.GetObject("FindTargetToolStripMenuItem.Image"), System.Drawing.Image)
         Me.FindTargetToolStripMenuItem.Name = "FindTargetToolStripMenuItem"
-        Me.FindTargetToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.G), System.Windows.Forms.Keys)
+        Me.FindTargetToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.T), System.Windows.Forms.Keys)
         Me.FindTargetToolStripMenuItem.Size = New System.Drawing.Size(224, 22)
         Me.FindTargetToolStripMenuItem.Text = "Find Tar&get"
         '

@@ -115,7 +115,7 @@ Public Class frmPlayList
             Properties.Main(NorvivexSecurityManager.clsSQLConnection.sConnectionString, NorvivexMediaPlayerUC.iUserId, "", oPlayListRecord.m_sGuid.ToString)
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -45,6 +45,12 @@ Public Class HostTests
         Click(uc.picPlay)
         Assert.Equal(1, nWanted)
         Assert.True(uc.picPlay.Enabled)
+
+        Dim stops As New List(Of String)
+        AddHandler uc.OnStopPlaying, Sub(id, p) stops.Add(p)
+        Click(uc.picBack)
+        Assert.Equal(sBack & "f1.wav", uc.AxMediaPlayer1.URL)
+        Assert.DoesNotContain(sBack & "f1.wav", stops)
     End Sub
 
     <Fact>
