@@ -39,7 +39,7 @@ Public Class NorvivexMediaPlayerUC2
     End Property
 
     Private bp As Double
-    Private Sub NorvivexMediaPlayerUC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub NorvivexMediaPlayerUC2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         InitMediaplayer()
     End Sub
 

@@ -1,6 +1,6 @@
 Public Class frmMain
 
-    Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' This reads the shared values set by clsMelveRo.Init; any exception is caught and
             ' the form stays open.

@@ -1,6 +1,6 @@
 Public Class frmTest
 
-  Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+  Private Sub frmTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Dim st As New clsMelveRo
     ' The last argument joins a select query and its table name with a pipe.
     st.Main(My.Settings.ConnectionString, 1, "", _
