@@ -97,7 +97,7 @@ Public Class NorvivexMediaPlayerUC
                 AxMediaPlayer1.Volume = value
             Catch ex As Exception
             End Try
-            tbVoise.Value = value
+            tbVolume.Value = value
 
         End Set
     End Property
@@ -236,7 +236,7 @@ Public Class NorvivexMediaPlayerUC
         ' Add any initialization after the InitializeComponent() call.
 
     End Sub
-    Private Sub picPlay_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picPause.EnabledChanged, picBeckJump.EnabledChanged, picPlay.EnabledChanged, _
+    Private Sub picPlay_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picPause.EnabledChanged, picBackJump.EnabledChanged, picPlay.EnabledChanged, _
          picNextJump.EnabledChanged, picBack.EnabledChanged, _
         picNext.EnabledChanged, picStop.EnabledChanged
         Dim s As String = CType(sender, PictureBox).Name
@@ -248,11 +248,11 @@ Public Class NorvivexMediaPlayerUC
                     Else
                         picBack.Image = My.Resources.DisableBack
                     End If
-                Case picBeckJump.Name
-                    If picBeckJump.Enabled Then
-                        picBeckJump.Image = My.Resources.BackJump
+                Case picBackJump.Name
+                    If picBackJump.Enabled Then
+                        picBackJump.Image = My.Resources.BackJump
                     Else
-                        picBeckJump.Image = My.Resources.DisableBackJump
+                        picBackJump.Image = My.Resources.DisableBackJump
                     End If
                 Case picNext.Name
                     If picNext.Enabled Then
@@ -365,17 +365,17 @@ Public Class NorvivexMediaPlayerUC
                 Catch ex As Exception
 
                 End Try
-                picMute.Image = My.Resources.VoiseOff
+                picMute.Image = My.Resources.VoiceOff
                 picMute.Tag = "Mute"
-                tbVoise.Enabled = False
+                tbVolume.Enabled = False
             Else
                 Try
                     AxMediaPlayer1.Mute = False
                 Catch ex As Exception
 
                 End Try
-                tbVoise.Enabled = True
-                picMute.Image = My.Resources.VoiseOn
+                tbVolume.Enabled = True
+                picMute.Image = My.Resources.VoiceOn
                 picMute.Tag = Nothing
             End If
         Catch ex As Exception
@@ -402,7 +402,7 @@ Public Class NorvivexMediaPlayerUC
                 picPause.Enabled = True
                 picStop.Enabled = True
                 picNextJump.Enabled = True
-                picBeckJump.Enabled = True
+                picBackJump.Enabled = True
                 If m_nIndex <= 0 Then
                     picBack.Enabled = False
                 Else
@@ -434,7 +434,7 @@ Public Class NorvivexMediaPlayerUC
                 picPause.Enabled = False
                 picStop.Enabled = False
                 picNextJump.Enabled = True
-                picBeckJump.Enabled = True
+                picBackJump.Enabled = True
 
                 If m_nIndex <= 0 Then
                     picBack.Enabled = False
@@ -451,7 +451,7 @@ Public Class NorvivexMediaPlayerUC
                 picPause.Enabled = False
                 picStop.Enabled = False
                 picNextJump.Enabled = True
-                picBeckJump.Enabled = True
+                picBackJump.Enabled = True
                 If m_nIndex <= 0 Then
                     picBack.Enabled = False
                 Else
@@ -466,10 +466,10 @@ Public Class NorvivexMediaPlayerUC
         End Select
     End Sub
 
-    Private Sub tbVoise_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbVoise.Scroll
+    Private Sub tbVolume_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbVolume.Scroll
         Try
 
-            AxMediaPlayer1.Volume = tbVoise.Value
+            AxMediaPlayer1.Volume = tbVolume.Value
 
         Catch ex As Exception
         End Try
@@ -525,7 +525,7 @@ Public Class NorvivexMediaPlayerUC
         End Try
     End Sub
 
-    Private Sub picBeckJump_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picBeckJump.Click
+    Private Sub picBackJump_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picBackJump.Click
         Try
             AxMediaPlayer1.CurrentPosition -= Convert.ToDouble(nudSec.Value)
 

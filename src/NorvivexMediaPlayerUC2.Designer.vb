@@ -26,13 +26,13 @@ Partial Class NorvivexMediaPlayerUC2
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(NorvivexMediaPlayerUC2))
         Me.nudSec = New System.Windows.Forms.NumericUpDown()
         Me.lblSec = New System.Windows.Forms.Label()
-        Me.tbVoise = New System.Windows.Forms.TrackBar()
+        Me.tbVolume = New System.Windows.Forms.TrackBar()
         Me.timerPos = New System.Windows.Forms.Timer(Me.components)
         Me.picPause = New System.Windows.Forms.PictureBox()
         Me.picPlay = New System.Windows.Forms.PictureBox()
         Me.picMute = New System.Windows.Forms.PictureBox()
         Me.picBack = New System.Windows.Forms.PictureBox()
-        Me.picBeckJump = New System.Windows.Forms.PictureBox()
+        Me.picBackJump = New System.Windows.Forms.PictureBox()
         Me.picPlaylist = New System.Windows.Forms.PictureBox()
         Me.picNextJump = New System.Windows.Forms.PictureBox()
         Me.picNext = New System.Windows.Forms.PictureBox()
@@ -41,12 +41,12 @@ Partial Class NorvivexMediaPlayerUC2
         Me.AxMediaPlayer1 = New AxWMPLib.AxWindowsMediaPlayer()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         CType(Me.nudSec, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.tbVoise, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.tbVolume, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picPause, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picPlay, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picMute, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picBack, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.picBeckJump, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.picBackJump, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picPlaylist, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picNextJump, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picNext, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -76,18 +76,18 @@ Partial Class NorvivexMediaPlayerUC2
         Me.lblSec.TabIndex = 2
         Me.lblSec.Text = "Sec(s)"
         '
-        'tbVoise
+        'tbVolume
         '
-        Me.tbVoise.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.tbVoise.AutoSize = False
-        Me.tbVoise.Location = New System.Drawing.Point(460, 42)
-        Me.tbVoise.Margin = New System.Windows.Forms.Padding(0)
-        Me.tbVoise.Maximum = 0
-        Me.tbVoise.Minimum = -9640
-        Me.tbVoise.Name = "tbVoise"
-        Me.tbVoise.Size = New System.Drawing.Size(73, 23)
-        Me.tbVoise.TabIndex = 3
-        Me.tbVoise.TickStyle = System.Windows.Forms.TickStyle.None
+        Me.tbVolume.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.tbVolume.AutoSize = False
+        Me.tbVolume.Location = New System.Drawing.Point(460, 42)
+        Me.tbVolume.Margin = New System.Windows.Forms.Padding(0)
+        Me.tbVolume.Maximum = 0
+        Me.tbVolume.Minimum = -9640
+        Me.tbVolume.Name = "tbVolume"
+        Me.tbVolume.Size = New System.Drawing.Size(73, 23)
+        Me.tbVolume.TabIndex = 3
+        Me.tbVolume.TickStyle = System.Windows.Forms.TickStyle.None
         '
         'timerPos
         '
@@ -123,7 +123,7 @@ Partial Class NorvivexMediaPlayerUC2
         '
         Me.picMute.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.picMute.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.picMute.Image = My.Resources.Resources.VoiseOn
+        Me.picMute.Image = My.Resources.Resources.VoiceOn
         Me.picMute.Location = New System.Drawing.Point(436, 38)
         Me.picMute.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.picMute.Name = "picMute"
@@ -146,19 +146,19 @@ Partial Class NorvivexMediaPlayerUC2
         Me.picBack.TabIndex = 1
         Me.picBack.TabStop = False
         '
-        'picBeckJump
+        'picBackJump
         '
-        Me.picBeckJump.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.picBeckJump.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.picBeckJump.Enabled = False
-        Me.picBeckJump.Image = My.Resources.Resources.DisableBackJump
-        Me.picBeckJump.Location = New System.Drawing.Point(218, 38)
-        Me.picBeckJump.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
-        Me.picBeckJump.Name = "picBeckJump"
-        Me.picBeckJump.Size = New System.Drawing.Size(31, 27)
-        Me.picBeckJump.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.picBeckJump.TabIndex = 1
-        Me.picBeckJump.TabStop = False
+        Me.picBackJump.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.picBackJump.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.picBackJump.Enabled = False
+        Me.picBackJump.Image = My.Resources.Resources.DisableBackJump
+        Me.picBackJump.Location = New System.Drawing.Point(218, 38)
+        Me.picBackJump.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.picBackJump.Name = "picBackJump"
+        Me.picBackJump.Size = New System.Drawing.Size(31, 27)
+        Me.picBackJump.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.picBackJump.TabIndex = 1
+        Me.picBackJump.TabStop = False
         '
         'picPlaylist
         '
@@ -252,8 +252,8 @@ Partial Class NorvivexMediaPlayerUC2
         Me.Controls.Add(Me.picPlay)
         Me.Controls.Add(Me.picMute)
         Me.Controls.Add(Me.picBack)
-        Me.Controls.Add(Me.tbVoise)
-        Me.Controls.Add(Me.picBeckJump)
+        Me.Controls.Add(Me.tbVolume)
+        Me.Controls.Add(Me.picBackJump)
         Me.Controls.Add(Me.picPlaylist)
         Me.Controls.Add(Me.picNextJump)
         Me.Controls.Add(Me.lblSec)
@@ -268,12 +268,12 @@ Partial Class NorvivexMediaPlayerUC2
         Me.Name = "NorvivexMediaPlayerUC2"
         Me.Size = New System.Drawing.Size(607, 99)
         CType(Me.nudSec, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.tbVoise, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.tbVolume, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picPause, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picPlay, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picMute, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picBack, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.picBeckJump, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.picBackJump, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picPlaylist, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picNextJump, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picNext, System.ComponentModel.ISupportInitialize).EndInit()
@@ -288,13 +288,13 @@ Partial Class NorvivexMediaPlayerUC2
     Friend WithEvents picPause As System.Windows.Forms.PictureBox
     Friend WithEvents picStop As System.Windows.Forms.PictureBox
     Friend WithEvents picBack As System.Windows.Forms.PictureBox
-    Friend WithEvents picBeckJump As System.Windows.Forms.PictureBox
+    Friend WithEvents picBackJump As System.Windows.Forms.PictureBox
     Friend WithEvents nudSec As System.Windows.Forms.NumericUpDown
     Friend WithEvents lblSec As System.Windows.Forms.Label
     Friend WithEvents picNextJump As System.Windows.Forms.PictureBox
     Friend WithEvents picNext As System.Windows.Forms.PictureBox
     Friend WithEvents picPlaylist As System.Windows.Forms.PictureBox
-    Friend WithEvents tbVoise As System.Windows.Forms.TrackBar
+    Friend WithEvents tbVolume As System.Windows.Forms.TrackBar
     Friend WithEvents picMute As System.Windows.Forms.PictureBox
     Friend WithEvents timerPos As System.Windows.Forms.Timer
     Public WithEvents tbPos As System.Windows.Forms.TrackBar

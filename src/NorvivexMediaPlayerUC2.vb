@@ -72,7 +72,7 @@ Public Class NorvivexMediaPlayerUC2
             Catch ex As Exception
 
             End Try
-            tbVoise.Value = value
+            tbVolume.Value = value
         End Set
     End Property
 
@@ -90,7 +90,7 @@ Public Class NorvivexMediaPlayerUC2
             Dim sQ As String = sQuery.Split("|")(0)
             NorvivexMediaPlayerUC.sTBName = sQuery.Split("|")(1)
             sQuery = sQ
-            Dim sSelctQuery As String = "Select i.CallId as CallId," &
+            Dim sSelectQuery As String = "Select i.CallId as CallId," &
             " l.[DBFolderName] + l.[ArchiveFolderName]+ '\'+  r.[servername]  +  '\' + 'card'  + ltrim(str(l.CardNum)) + 'channel' + ltrim(str(l.ChannelNum)) + '\' +  i.[FileName] +  CASE i.SaveType WHEN 0 THEN '.BIN' " &
             "  WHEN 1 THEN '.BIN' WHEN 5 THEN '.tls' WHEN 6 THEN '.MP3'  ELSE '.WAV' END as Path , " &
             " i.IsMark as  IsMark,i.PlayLock as PlayLock " &
@@ -101,7 +101,7 @@ Public Class NorvivexMediaPlayerUC2
              " Where i.CallId in (" & sQuery & " ) "
             arPl.Clear()
             NorvivexMediaPlayerUC.iUserId = iUserId
-            command.CommandText = sSelctQuery
+            command.CommandText = sSelectQuery
             command.Connection = m_sql.SimpleConnectToDB(m_con)
             da.SelectCommand = command
             da.Fill(NorvivexMediaPlayerUC.m_tb)
@@ -126,9 +126,9 @@ Public Class NorvivexMediaPlayerUC2
 
                 arPl.Add(pli)
                 Dim s As String = System.IO.Path.GetFileName(pli.m_sPath)
-                Dim oItme As New ListViewItem(s, 0)
-                oItme.Tag = pli
-                PlayListForm.lvPlayList.Items.Add(oItme)
+                Dim oItem As New ListViewItem(s, 0)
+                oItem.Tag = pli
+                PlayListForm.lvPlayList.Items.Add(oItem)
             Next
             Play()
         Catch ex As Exception
@@ -198,9 +198,9 @@ Public Class NorvivexMediaPlayerUC2
                            False, False, Nothing, sel.Count - i)
                 arPl.Add(pli)
                 Dim s As String = System.IO.Path.GetFileName(pli.m_sPath)
-                Dim oItme As New ListViewItem(s, 0)
-                oItme.Tag = pli
-                PlayListForm.lvPlayList.Items.Add(oItme)
+                Dim oItem As New ListViewItem(s, 0)
+                oItem.Tag = pli
+                PlayListForm.lvPlayList.Items.Add(oItem)
             Next
             Play()
         Catch ex As Exception
@@ -212,7 +212,7 @@ Public Class NorvivexMediaPlayerUC2
 
 
 
-    Private Sub picPlay_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles picStop.EnabledChanged, picPlay.EnabledChanged, picPause.EnabledChanged, picNextJump.EnabledChanged, picNext.EnabledChanged, picBeckJump.EnabledChanged, picBack.EnabledChanged
+    Private Sub picPlay_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles picStop.EnabledChanged, picPlay.EnabledChanged, picPause.EnabledChanged, picNextJump.EnabledChanged, picNext.EnabledChanged, picBackJump.EnabledChanged, picBack.EnabledChanged
         Dim sN As String = CType(sender, PictureBox).Name
         Try
             Select Case sN
@@ -222,11 +222,11 @@ Public Class NorvivexMediaPlayerUC2
                     Else
                         Me.picBack.Image = My.Resources.DisableBack
                     End If
-                Case picBeckJump.Name
-                    If picBeckJump.Enabled Then
-                        Me.picBeckJump.Image = My.Resources.BackJump
+                Case picBackJump.Name
+                    If picBackJump.Enabled Then
+                        Me.picBackJump.Image = My.Resources.BackJump
                     Else
-                        Me.picBeckJump.Image = My.Resources.DisableBackJump
+                        Me.picBackJump.Image = My.Resources.DisableBackJump
                     End If
                 Case picNext.Name
                     If picNext.Enabled Then
@@ -328,9 +328,9 @@ Public Class NorvivexMediaPlayerUC2
 
                 End Try
 
-                Me.picMute.Image = My.Resources.VoiseOff
+                Me.picMute.Image = My.Resources.VoiceOff
                 Me.picMute.Tag = "Mute"
-                Me.tbVoise.Enabled = False
+                Me.tbVolume.Enabled = False
             Else
                 Try
                     Me.AxMediaPlayer1.Ctlcontrols.Mute() = False
@@ -338,8 +338,8 @@ Public Class NorvivexMediaPlayerUC2
 
                 End Try
 
-                Me.tbVoise.Enabled = True
-                Me.picMute.Image = My.Resources.VoiseOn
+                Me.tbVolume.Enabled = True
+                Me.picMute.Image = My.Resources.VoiceOn
                 Me.picMute.Tag = Nothing
             End If
         Catch ex As Exception
@@ -353,9 +353,9 @@ Public Class NorvivexMediaPlayerUC2
 
     End Sub
 
-    Private Sub tbVoise_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbVoise.Scroll
+    Private Sub tbVolume_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbVolume.Scroll
         Try
-            Me.AxMediaPlayer1.Ctlcontrols.Volume() = Me.tbVoise.Value
+            Me.AxMediaPlayer1.Ctlcontrols.Volume() = Me.tbVolume.Value
         Catch ex As Exception
 
         End Try
@@ -414,7 +414,7 @@ Public Class NorvivexMediaPlayerUC2
         End Try
     End Sub
 
-    Private Sub picBeckJump_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picBeckJump.Click
+    Private Sub picBackJump_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picBackJump.Click
         Try
             With Me.AxMediaPlayer1.Ctlcontrols
                 .currentPosition = .currentPosition - nudSec.Value
@@ -466,7 +466,7 @@ Public Class NorvivexMediaPlayerUC2
                 Me.picPause.Enabled = True
                 Me.picStop.Enabled = True
                 Me.picNextJump.Enabled = True
-                Me.picBeckJump.Enabled = True
+                Me.picBackJump.Enabled = True
                 If m_nIndex <= 0 Then
                     Me.picBack.Enabled = False
                 Else
@@ -499,7 +499,7 @@ Public Class NorvivexMediaPlayerUC2
                 Me.picPause.Enabled = False
                 Me.picStop.Enabled = False
                 Me.picNextJump.Enabled = True
-                Me.picBeckJump.Enabled = True
+                Me.picBackJump.Enabled = True
                 If m_nIndex <= 0 Then
                     Me.picBack.Enabled = False
                 Else

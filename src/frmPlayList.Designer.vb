@@ -27,8 +27,8 @@ Partial Class frmPlayList
         Me.tsmiWPlay = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmiGPlay = New System.Windows.Forms.ToolStripMenuItem
         Me.ViewFaxToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.tsmiPropertise = New System.Windows.Forms.ToolStripMenuItem
-        Me.AddToPhonbookToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.tsmiProperties = New System.Windows.Forms.ToolStripMenuItem
+        Me.AddToPhonebookToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmiSendTo = New System.Windows.Forms.ToolStripMenuItem
         Me.FindTargetToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.AddToCartableToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -63,7 +63,7 @@ Partial Class frmPlayList
         '
         'cmsMain
         '
-        Me.cmsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiWPlay, Me.tsmiGPlay, Me.ViewFaxToolStripMenuItem, Me.tsmiPropertise, Me.AddToPhonbookToolStripMenuItem, Me.tsmiSendTo, Me.FindTargetToolStripMenuItem, Me.AddToCartableToolStripMenuItem, Me.LockToolStripMenuItem, Me.UnLockToolStripMenuItem, Me.MarkAllToolStripMenuItem, Me.UnMarkAllToolStripMenuItem, Me.ArchiveToolStripMenuItem})
+        Me.cmsMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiWPlay, Me.tsmiGPlay, Me.ViewFaxToolStripMenuItem, Me.tsmiProperties, Me.AddToPhonebookToolStripMenuItem, Me.tsmiSendTo, Me.FindTargetToolStripMenuItem, Me.AddToCartableToolStripMenuItem, Me.LockToolStripMenuItem, Me.UnLockToolStripMenuItem, Me.MarkAllToolStripMenuItem, Me.UnMarkAllToolStripMenuItem, Me.ArchiveToolStripMenuItem})
         Me.cmsMain.Name = "cmsMain"
         Me.cmsMain.Size = New System.Drawing.Size(225, 290)
         '
@@ -92,21 +92,21 @@ Partial Class frmPlayList
         Me.ViewFaxToolStripMenuItem.Text = "View Fa&x"
         Me.ViewFaxToolStripMenuItem.Visible = False
         '
-        'tsmiPropertise
+        'tsmiProperties
         '
-        Me.tsmiPropertise.Image = CType(resources.GetObject("tsmiPropertise.Image"), System.Drawing.Image)
-        Me.tsmiPropertise.Name = "tsmiPropertise"
-        Me.tsmiPropertise.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.I), System.Windows.Forms.Keys)
-        Me.tsmiPropertise.Size = New System.Drawing.Size(224, 22)
-        Me.tsmiPropertise.Text = "Propert&ise"
+        Me.tsmiProperties.Image = CType(resources.GetObject("tsmiProperties.Image"), System.Drawing.Image)
+        Me.tsmiProperties.Name = "tsmiProperties"
+        Me.tsmiProperties.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.I), System.Windows.Forms.Keys)
+        Me.tsmiProperties.Size = New System.Drawing.Size(224, 22)
+        Me.tsmiProperties.Text = "Propert&ise"
         '
-        'AddToPhonbookToolStripMenuItem
+        'AddToPhonebookToolStripMenuItem
         '
-        Me.AddToPhonbookToolStripMenuItem.Name = "AddToPhonbookToolStripMenuItem"
-        Me.AddToPhonbookToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
-        Me.AddToPhonbookToolStripMenuItem.Size = New System.Drawing.Size(224, 22)
-        Me.AddToPhonbookToolStripMenuItem.Text = "Add to Phonbook"
-        Me.AddToPhonbookToolStripMenuItem.Visible = False
+        Me.AddToPhonebookToolStripMenuItem.Name = "AddToPhonebookToolStripMenuItem"
+        Me.AddToPhonebookToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
+        Me.AddToPhonebookToolStripMenuItem.Size = New System.Drawing.Size(224, 22)
+        Me.AddToPhonebookToolStripMenuItem.Text = "Add to Phonbook"
+        Me.AddToPhonebookToolStripMenuItem.Visible = False
         '
         'tsmiSendTo
         '
@@ -204,8 +204,8 @@ Partial Class frmPlayList
     Friend WithEvents tsmiWPlay As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiGPlay As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ViewFaxToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents tsmiPropertise As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AddToPhonbookToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiProperties As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AddToPhonebookToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiSendTo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FindTargetToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AddToCartableToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

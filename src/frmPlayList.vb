@@ -107,8 +107,8 @@ Public Class frmPlayList
         End Try
     End Sub
 
-#Region "Propertise Part"
-    Private Sub tsmiPropertise_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiPropertise.Click
+#Region "Menu Part"
+    Private Sub tsmiProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiProperties.Click
         Try
             Dim oPlayListRecord As clsPlayListRecord = CType(lvPlayList.SelectedItems(0).Tag, clsPlayListRecord)
             Dim Properties As New Norvivex41SFileProperties.clsNorvivex41SFileProperties
@@ -119,7 +119,7 @@ Public Class frmPlayList
         End Try
     End Sub
 
-    Private Sub AddToPhonbookToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddToPhonbookToolStripMenuItem.Click
+    Private Sub AddToPhonebookToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddToPhonebookToolStripMenuItem.Click
 
     End Sub
 

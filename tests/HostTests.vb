@@ -72,21 +72,21 @@ Public Class HostTests
         uc.nudSec.Value = 2
         Click(uc.picNextJump)
         Assert.Equal(8, mp.CurrentPosition)
-        Click(uc.picBeckJump)
+        Click(uc.picBackJump)
         Assert.Equal(6, mp.CurrentPosition)
         Click(uc.picStop)
         Assert.Equal({True, False, False}, {uc.picPlay.Enabled, uc.picPause.Enabled, uc.picStop.Enabled})
         Assert.Equal(0, mp.CurrentPosition)
 
         uc.Volume = -500
-        Assert.Equal({-500, -500}, {mp.Volume, uc.tbVoise.Value})
-        uc.tbVoise.Value = -1000
-        Raise(uc.tbVoise, "OnScroll")
+        Assert.Equal({-500, -500}, {mp.Volume, uc.tbVolume.Value})
+        uc.tbVolume.Value = -1000
+        Raise(uc.tbVolume, "OnScroll")
         Assert.Equal(-1000, uc.Volume)
         Click(uc.picMute)
-        Assert.Equal({True, False}, {mp.Mute, uc.tbVoise.Enabled})
+        Assert.Equal({True, False}, {mp.Mute, uc.tbVolume.Enabled})
         Click(uc.picMute)
-        Assert.Equal({False, True}, {mp.Mute, uc.tbVoise.Enabled})
+        Assert.Equal({False, True}, {mp.Mute, uc.tbVolume.Enabled})
 
         Click(uc.picPlaylist)
         Dim lv = uc.PlayListForm.lvPlayList

@@ -58,7 +58,7 @@ Public Class PlayListTests
         pl.tsmiWPlay.PerformClick()
         Assert.Equal(files(1), uc.AxMediaPlayer1.FileName)
 
-        pl.tsmiPropertise.PerformClick()
+        pl.tsmiProperties.PerformClick()
         Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) f.Controls.Count = 1 AndAlso f.Controls(0).Text.Contains("b2"))
 
         ' Mono here can't hand a document or a folder to the desktop's opener: an attempt to open

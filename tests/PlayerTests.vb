@@ -110,8 +110,8 @@ Public Class PlayerTests
         uc.nudSec.Value = 2
         Click(uc.picNextJump)
         Assert.Equal(8, mp.CurrentPosition)
-        Click(uc.picBeckJump)
-        Click(uc.picBeckJump)
+        Click(uc.picBackJump)
+        Click(uc.picBackJump)
         Assert.Equal(4, mp.CurrentPosition)
 
         Click(uc.picStop)
@@ -143,15 +143,15 @@ Public Class PlayerTests
     Public Sub VolumeAndMute()
         Dim uc = Hosted(Of NorvivexMediaPlayerUC)()
         uc.Volume = -500
-        Assert.Equal({-500, -500}, {uc.AxMediaPlayer1.Volume, uc.tbVoise.Value})
-        uc.tbVoise.Value = -1000
-        Raise(uc.tbVoise, "OnScroll")
+        Assert.Equal({-500, -500}, {uc.AxMediaPlayer1.Volume, uc.tbVolume.Value})
+        uc.tbVolume.Value = -1000
+        Raise(uc.tbVolume, "OnScroll")
         Assert.Equal(-1000, uc.Volume)
         Click(uc.picMute)
-        Assert.Equal({True, False}, {uc.AxMediaPlayer1.Mute, uc.tbVoise.Enabled})
-        Assert.Equal(Res.VoiseOff.Size, uc.picMute.Image.Size)
+        Assert.Equal({True, False}, {uc.AxMediaPlayer1.Mute, uc.tbVolume.Enabled})
+        Assert.Equal(Res.VoiceOff.Size, uc.picMute.Image.Size)
         Click(uc.picMute)
-        Assert.Equal({False, True}, {uc.AxMediaPlayer1.Mute, uc.tbVoise.Enabled})
-        Assert.Equal(Res.VoiseOn.Size, uc.picMute.Image.Size)
+        Assert.Equal({False, True}, {uc.AxMediaPlayer1.Mute, uc.tbVolume.Enabled})
+        Assert.Equal(Res.VoiceOn.Size, uc.picMute.Image.Size)
     End Sub
 End Class

@@ -188,9 +188,9 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property VoiseOff() As System.Drawing.Bitmap
+        Friend ReadOnly Property VoiceOff() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("VoiseOff", resourceCulture)
+                Dim obj As Object = ResourceManager.GetObject("VoiceOff", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
             End Get
         End Property
@@ -198,9 +198,9 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property VoiseOn() As System.Drawing.Bitmap
+        Friend ReadOnly Property VoiceOn() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("VoiseOn", resourceCulture)
+                Dim obj As Object = ResourceManager.GetObject("VoiceOn", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
             End Get
         End Property
