@@ -34,7 +34,7 @@ Public Class NorvivexMediaPlayerUC
     Public Shared ftpUserName As String = ""
     Public Shared ftpPassword As String = ""
     Public m_User As clsSecurityManager
-    Private n As New clsMelveRo
+    Private m_MelveRo As New clsMelveRo
     Private m_playlistform As frmPlayList
     Public Property PlayListForm() As frmPlayList
         Get
@@ -109,7 +109,7 @@ Public Class NorvivexMediaPlayerUC
             If m_tb Is Nothing Then m_tb = New DataTable
             m_tb.Clear()
             clsSQLConnection.sConnectionString = sConnectionString
-            n.Init(sConnectionString, iUserId, sPassword, sQuery)
+            m_MelveRo.Init(sConnectionString, iUserId, sPassword, sQuery)
             If m_sql Is Nothing Then m_sql = New clsSQLConnection()
             m_User = New clsSecurityManager()
             m_User.InitUsers(iUserId)
@@ -179,7 +179,7 @@ Public Class NorvivexMediaPlayerUC
 
         Try
             clsSQLConnection.sConnectionString = sConnectionString
-            n.Init(sConnectionString, iUserId, sPassword, sQuery)
+            m_MelveRo.Init(sConnectionString, iUserId, sPassword, sQuery)
 
             NorvivexMediaPlayerUC.ftpPassword = ftpPassword
             NorvivexMediaPlayerUC.ftpUserName = ftpUserName
@@ -537,16 +537,16 @@ Public Class NorvivexMediaPlayerUC
 
     Private Sub timerPos_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerPos.Tick
         Try
-            bp = Math.Floor(AxMediaPlayer1.CurrentPosition)
-            If (bp >= tbPos.Minimum) AndAlso (bp <= tbPos.Maximum) Then
-                tbPos.Value = bp
+            dPosition = Math.Floor(AxMediaPlayer1.CurrentPosition)
+            If (dPosition >= tbPos.Minimum) AndAlso (dPosition <= tbPos.Maximum) Then
+                tbPos.Value = dPosition
             End If
         Catch ex As Exception
 
         End Try
     End Sub
 
-    Dim bp As Double
+    Dim dPosition As Double
 
     Private Sub tbPos_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbPos.Scroll
         Try

@@ -11,7 +11,7 @@ Public Class NorvivexMediaPlayerUC2
     Private m_nIndex As Integer = 0
     Public m_User As clsSecurityManager
     Dim m_playlistform As frmPlayList
-    Private n As clsMelveRo = New clsMelveRo
+    Private m_MelveRo As clsMelveRo = New clsMelveRo
     Public Event OnStartPlaying(ByVal sCallId As String, ByVal sPath As String)
     Public Event OnStopPlaying(ByVal sCallId As String, ByVal sPath As String)
 
@@ -38,7 +38,7 @@ Public Class NorvivexMediaPlayerUC2
         End Set
     End Property
 
-    Private bp As Double
+    Private dPosition As Double
     Private Sub NorvivexMediaPlayerUC2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         InitMediaplayer()
     End Sub
@@ -82,7 +82,7 @@ Public Class NorvivexMediaPlayerUC2
             If NorvivexMediaPlayerUC.m_tb Is Nothing Then NorvivexMediaPlayerUC.m_tb = New DataTable
             NorvivexMediaPlayerUC.m_tb.Clear()
             clsSQLConnection.sConnectionString = sConnectionString
-            n.Init(sConnectionString, iUserId, sPassword, sQuery)
+            m_MelveRo.Init(sConnectionString, iUserId, sPassword, sQuery)
             If m_sql Is Nothing Then m_sql = New clsSQLConnection
             m_User = New clsSecurityManager
             m_User.InitUsers(iUserId)
@@ -157,7 +157,7 @@ Public Class NorvivexMediaPlayerUC2
 
 
             clsSQLConnection.sConnectionString = sConnectionString
-            n.Init(sConnectionString, iUserId, sPassword, NorvivexMediaPlayerUC.sQuery)
+            m_MelveRo.Init(sConnectionString, iUserId, sPassword, NorvivexMediaPlayerUC.sQuery)
             NorvivexMediaPlayerUC.ftpPassword = ftpPassword
             NorvivexMediaPlayerUC.ftpUserName = ftpUserName
 
@@ -426,9 +426,9 @@ Public Class NorvivexMediaPlayerUC2
 
     Private Sub timerPos_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerPos.Tick
         Try
-            bp = Math.Floor(Me.AxMediaPlayer1.Ctlcontrols.currentPosition)
-            If bp >= Me.tbPos.Minimum AndAlso bp <= Me.tbPos.Maximum Then
-                Me.tbPos.Value = bp
+            dPosition = Math.Floor(Me.AxMediaPlayer1.Ctlcontrols.currentPosition)
+            If dPosition >= Me.tbPos.Minimum AndAlso dPosition <= Me.tbPos.Maximum Then
+                Me.tbPos.Value = dPosition
             End If
         Catch ex As Exception
 
