@@ -29,7 +29,7 @@ Public Class NorvivexMediaPlayerUC
     Private da As SqlDataAdapter
     Private command As SqlCommand
     Private m_playlog As clsPlayedLog
-    Public arPl As Collection(Of clsPlayListRecord) ' n array of play list items
+    Public arPl As Collection(Of clsPlayListRecord) ' the play list items
     Private m_nIndex As Integer = 0
     Public Shared ftpUserName As String = ""
     Public Shared ftpPassword As String = ""
@@ -188,7 +188,7 @@ Public Class NorvivexMediaPlayerUC
             m_User = New clsSecurityManager()
             m_User.InitUsers(iUserId)
             Try
-                If m_nIndex < arPl.Count Then RaiseEvent OnStopPlaying(arPl.Item(m_nIndex).m_sGuid.ToString(), arPl.Item(m_nIndex).m_sPath)
+                If m_nIndex < arPl.Count Then RaiseEvent OnStopPlaying(arPl.Item(m_nIndex).m_sGuid, arPl.Item(m_nIndex).m_sPath)
             Catch ex As Exception
             End Try
             arPl.Clear()
@@ -293,7 +293,7 @@ Public Class NorvivexMediaPlayerUC
     End Sub
 
     ''' <summary>
-    ''' Palys a specific index in the current collection
+    ''' Plays a specific index in the current collection
     ''' </summary>
     ''' <param name="index"></param>
     ''' <returns></returns>
@@ -394,8 +394,6 @@ Public Class NorvivexMediaPlayerUC
     End Sub
 
     Private Sub AxMediaPlayer1_PlayStateChange(ByVal sender As System.Object, ByVal e As AxMediaPlayer._MediaPlayerEvents_PlayStateChangeEvent) Handles AxMediaPlayer1.PlayStateChange
-        Dim v As MPPlayStateConstants = e.newState
-        Dim old As MPPlayStateConstants = e.oldState
         Select Case e.newState
             Case MPPlayStateConstants.mpPlaying
                 picPlay.Enabled = False
@@ -505,9 +503,8 @@ Public Class NorvivexMediaPlayerUC
 
     Private Sub picBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picBack.Click
         Try
-            Dim g As Integer = m_nIndex - 1
-            Play(g)
-            RaiseEvent OnStopPlaying(arPl.Item(m_nIndex + 1).m_sGuid.ToString(), arPl.Item(m_nIndex + 1).m_sPath)
+            Play(m_nIndex - 1)
+            RaiseEvent OnStopPlaying(arPl.Item(m_nIndex + 1).m_sGuid, arPl.Item(m_nIndex + 1).m_sPath)
         Catch ex As Exception
 
         End Try
@@ -516,10 +513,9 @@ Public Class NorvivexMediaPlayerUC
 
     Private Sub picNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picNext.Click
         Try
-            Dim g As Integer = m_nIndex + 1
-            Play(g)
+            Play(m_nIndex + 1)
 
-            RaiseEvent OnStopPlaying(arPl.Item(m_nIndex - 1).m_sGuid.ToString(), arPl.Item(m_nIndex - 1).m_sPath)
+            RaiseEvent OnStopPlaying(arPl.Item(m_nIndex - 1).m_sGuid, arPl.Item(m_nIndex - 1).m_sPath)
         Catch ex As Exception
 
         End Try
@@ -550,10 +546,7 @@ Public Class NorvivexMediaPlayerUC
 
     Private Sub tbPos_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbPos.Scroll
         Try
-            If 1 = 1 Then
-                AxMediaPlayer1.CurrentPosition = tbPos.Value
-
-            End If
+            AxMediaPlayer1.CurrentPosition = tbPos.Value
         Catch ex As Exception
 
         End Try
@@ -567,7 +560,7 @@ Public Class NorvivexMediaPlayerUC
             End If
             Try
                 If arPl.Count > m_nIndex Then
-                    RaiseEvent OnStopPlaying(arPl.Item(m_nIndex).m_sGuid.ToString(), arPl.Item(m_nIndex).m_sPath)
+                    RaiseEvent OnStopPlaying(arPl.Item(m_nIndex).m_sGuid, arPl.Item(m_nIndex).m_sPath)
 
                 End If
             Catch ex As Exception

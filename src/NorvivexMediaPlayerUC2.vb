@@ -47,7 +47,7 @@ Public Class NorvivexMediaPlayerUC2
     Sub InitMediaplayer()
         Try
             Try
-                Me.AxMediaPlayer1.URL() = Application.StartupPath & "\start.wav"
+                Me.AxMediaPlayer1.URL = Application.StartupPath & "\start.wav"
                 Me.AxMediaPlayer1.Ctlcontrols.play()
             Catch ex As Exception
 
@@ -148,7 +148,7 @@ Public Class NorvivexMediaPlayerUC2
         Try
             Try
                 If m_nIndex < arPl.Count Then
-                    RaiseEvent OnStopPlaying(arPl(m_nIndex).m_sGuid.ToString, arPl(m_nIndex).m_sPath)
+                    RaiseEvent OnStopPlaying(arPl(m_nIndex).m_sGuid, arPl(m_nIndex).m_sPath)
                 End If
 
             Catch ex As Exception
@@ -298,7 +298,7 @@ Public Class NorvivexMediaPlayerUC2
                     End Try
                     m_nIndex = item.m_nIndex - 1
                     RaiseEvent OnStartPlaying(item.m_sGuid, item.m_sPath)
-                    Me.AxMediaPlayer1.URL() = item.m_sPath
+                    Me.AxMediaPlayer1.URL = item.m_sPath
                     Me.AxMediaPlayer1.Ctlcontrols.play()
                 End If
             Else
@@ -323,7 +323,7 @@ Public Class NorvivexMediaPlayerUC2
         Try
             If picMute.Tag Is Nothing Then
                 Try
-                    Me.AxMediaPlayer1.Ctlcontrols.Mute() = True
+                    Me.AxMediaPlayer1.Ctlcontrols.Mute = True
                 Catch ex As Exception
 
                 End Try
@@ -333,7 +333,7 @@ Public Class NorvivexMediaPlayerUC2
                 Me.tbVolume.Enabled = False
             Else
                 Try
-                    Me.AxMediaPlayer1.Ctlcontrols.Mute() = False
+                    Me.AxMediaPlayer1.Ctlcontrols.Mute = False
                 Catch ex As Exception
 
                 End Try
@@ -355,7 +355,7 @@ Public Class NorvivexMediaPlayerUC2
 
     Private Sub tbVolume_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbVolume.Scroll
         Try
-            Me.AxMediaPlayer1.Ctlcontrols.Volume() = Me.tbVolume.Value
+            Me.AxMediaPlayer1.Ctlcontrols.Volume = Me.tbVolume.Value
         Catch ex As Exception
 
         End Try
@@ -396,9 +396,8 @@ Public Class NorvivexMediaPlayerUC2
 
         Try
 
-            Dim nValue As Integer = m_nIndex - 1
-            Play(nValue)
-            RaiseEvent OnStopPlaying(arPl(m_nIndex + 1).m_sGuid.ToString, arPl(m_nIndex + 1).m_sPath)
+            Play(m_nIndex - 1)
+            RaiseEvent OnStopPlaying(arPl(m_nIndex + 1).m_sGuid, arPl(m_nIndex + 1).m_sPath)
         Catch ex As Exception
 
         End Try
@@ -406,9 +405,8 @@ Public Class NorvivexMediaPlayerUC2
 
     Private Sub picNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picNext.Click
         Try
-            Dim nValue As Integer = m_nIndex + 1
-            Play(nValue)
-            RaiseEvent OnStopPlaying(arPl(m_nIndex - 1).m_sGuid.ToString, arPl(m_nIndex - 1).m_sPath)
+            Play(m_nIndex + 1)
+            RaiseEvent OnStopPlaying(arPl(m_nIndex - 1).m_sGuid, arPl(m_nIndex - 1).m_sPath)
         Catch ex As Exception
 
         End Try
@@ -512,7 +510,7 @@ Public Class NorvivexMediaPlayerUC2
                 End If
                 Try
                     If arPl.Count > m_nIndex Then
-                        RaiseEvent OnStopPlaying(arPl(m_nIndex).m_sGuid.ToString, arPl(m_nIndex).m_sPath)
+                        RaiseEvent OnStopPlaying(arPl(m_nIndex).m_sGuid, arPl(m_nIndex).m_sPath)
                     End If
                 Catch ex As Exception
 

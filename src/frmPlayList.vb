@@ -22,7 +22,7 @@ Public Class frmPlayList
         ' Closing by the user only hides the form so the owner can show it again with its list
         ' intact; other close reasons, such as application exit, still close it.
         If e.CloseReason = CloseReason.UserClosing Then
-            e.Cancel = True ' Tell .net app to suggestly ignore the command
+            e.Cancel = True ' Keeps the form open
             Me.Hide()
         End If
     End Sub
@@ -112,7 +112,7 @@ Public Class frmPlayList
         Try
             Dim oPlayListRecord As clsPlayListRecord = CType(lvPlayList.SelectedItems(0).Tag, clsPlayListRecord)
             Dim Properties As New Norvivex41SFileProperties.clsNorvivex41SFileProperties
-            Properties.Main(NorvivexSecurityManager.clsSQLConnection.sConnectionString, NorvivexMediaPlayerUC.iUserId, "", oPlayListRecord.m_sGuid.ToString)
+            Properties.Main(NorvivexSecurityManager.clsSQLConnection.sConnectionString, NorvivexMediaPlayerUC.iUserId, "", oPlayListRecord.m_sGuid)
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -134,9 +134,8 @@ Public Class frmPlayList
                     ' leaving earlier copies in place.
                     My.Computer.FileSystem.CopyFile(CType(lvPlayList.SelectedItems(i).Tag, clsPlayListRecord).m_sPath, sFolderPath & Path.GetFileName(CType(lvPlayList.SelectedItems(i).Tag, clsPlayListRecord).m_sPath), True)
                 Next
-                Dim sCount As Integer = lvPlayList.SelectedItems.Count
                 ' Reached only when every selected file was copied.
-                MsgBox(sCount.ToString & " file(s) copied successfully.")
+                MsgBox(lvPlayList.SelectedItems.Count.ToString & " file(s) copied successfully.")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -183,13 +182,10 @@ Public Class frmPlayList
 
     Private Sub cmsMain_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmsMain.Opening
         Try
-            ' Suppresses the menu when nothing is selected; the cast below then fails and is
-            ' caught, leaving the cancel in place.
+            ' Suppresses the menu when nothing is selected.
             If lvPlayList.SelectedItems.Count = 0 Then
                 e.Cancel = True
             End If
-
-            Dim oPlayListRecord As clsPlayListRecord = CType(lvPlayList.SelectedItems(0).Tag, clsPlayListRecord)
 
         Catch ex As Exception
 
