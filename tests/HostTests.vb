@@ -1,7 +1,7 @@
 Imports MelveRo
 Imports Host
 
-''' <summary>Jobs 9 and 10: the embeddable controls in the example host.</summary>
+''' <summary>The embeddable controls in the example host.</summary>
 Public Class HostTests
     Inherits UiTest
 

@@ -1,6 +1,6 @@
 Imports MelveRo
 
-''' <summary>Jobs 7 and 8: the playlist window and its context menu.</summary>
+''' <summary>The playlist window and its context menu.</summary>
 Public Class PlayListTests
     Inherits UiTest
 

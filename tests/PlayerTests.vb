@@ -1,7 +1,7 @@
 Imports MelveRo
 Imports Res = MelveRo.My.Resources.Resources
 
-''' <summary>Jobs 1 to 8: the start and NorvivexMediaPlayerUC with its playlist window.</summary>
+''' <summary>The start and NorvivexMediaPlayerUC with its playlist window.</summary>
 Public Class PlayerTests
     Inherits UiTest
 
